@@ -14,7 +14,7 @@ using Xunit;
 
 public class Form1Tests
 {
-    const string Set = "\u00cc1234\u00b7\u00b9\u00b4\u00b9\u00b4\u00b8\u00ce"; // 1234 in set B, check 88
+    const string SetB1234 = "\u00cc1234\u00b7\u00b9\u00b4\u00b9\u00b4\u00b8\u00ce"; // 1234 in set B, check 88
 
     static Form1 Open()
     {
@@ -88,7 +88,7 @@ public class Form1Tests
             Assert.Equal("24", Text(form, "cboPointSize"));
             Assert.True(Find<CheckBox>(form, "chkHumanReadable").Checked);
             Assert.Equal("ZALRONOR_Code128B_3", Text(form, "txtFontUsed"));
-            Assert.Equal(Set, Text(form, "txtEncodedText"));
+            Assert.Equal(SetB1234, Text(form, "txtEncodedText"));
             Assert.True(DrawsBarcode(form));
         }
     }
