@@ -179,13 +179,12 @@ public class Form1Tests
             Find<RadioButton>(form, "optCode128C").Checked = true;
             WhileModal(() => Find<Button>(form, "btnPrint").PerformClick(), dialog =>
             {
-                Image page = PreviewPage(((PrintPreviewDialog)dialog).Document);
+                int[] page = Pixels(PreviewPage(((PrintPreviewDialog)dialog).Document));
                 PrintDocument expected = new PrintDocument();
                 expected.PrintPage += (s, e) => e.Graphics.DrawString(Text(form, "txtEncodedText"),
                     new Font(Text(form, "txtFontUsed"), 24), Brushes.Black, 100.0f, 100.0f);
-                Image drawn = PreviewPage(expected);
-                Assert.Equal(Pixels(drawn), Pixels(page));
-                Assert.Contains(Pixels(page), argb => argb != Color.White.ToArgb());
+                Assert.Equal(Pixels(PreviewPage(expected)), page);
+                Assert.Contains(page, argb => argb != Color.White.ToArgb());
             });
         }
     }

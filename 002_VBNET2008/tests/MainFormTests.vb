@@ -150,12 +150,12 @@ Public Class MainFormTests
             CType(Find(form, "optCode128C"), RadioButton).Checked = True
             WhileModal(Sub() CType(Find(form, "btnPrint"), Button).PerformClick(),
                        Sub(dialog)
-                           Dim page As Image = PreviewPage(CType(dialog, PrintPreviewDialog).Document)
+                           Dim page As Integer() = Pixels(PreviewPage(CType(dialog, PrintPreviewDialog).Document))
                            Dim expected As New PrintDocument
                            AddHandler expected.PrintPage, Sub(s, e) e.Graphics.DrawString(Find(form, "txtEncodedText").Text,
                                                                                           New Font(Find(form, "txtFontUsed").Text, 24), Brushes.Black, 100, 100)
-                           Assert.Equal(Pixels(PreviewPage(expected)), Pixels(page))
-                           Assert.Contains(Pixels(page), Function(argb) argb <> Color.White.ToArgb())
+                           Assert.Equal(Pixels(PreviewPage(expected)), page)
+                           Assert.Contains(page, Function(argb) argb <> Color.White.ToArgb())
                        End Sub)
         End Using
     End Sub
