@@ -104,7 +104,7 @@ public class Form1Tests
             Find<RadioButton>(form, "optCode128A").Checked = true;
             Assert.Equal(Code128Fonts.Code128A("1234"), Text(form, "txtEncodedText"));
 
-            // The boxes follow a switch of set; the drawing follows typing as well.
+            // The boxes and the drawing follow typing and a switch of set.
             foreach (string[] rejected in new[] {
                 new[] { "optCode128A", "ab" }, new[] { "optCode128C", "123" },
                 new[] { "optCode128C", "12a4" }, new[] { "optCode128A", "" } })
@@ -117,6 +117,7 @@ public class Form1Tests
                 Assert.False(DrawsBarcode(form), rejected[0] + " drew " + rejected[1]);
             }
             Find<TextBox>(form, "txtInput").Text = "1234";
+            Assert.Equal(Code128Fonts.Code128A("1234"), Text(form, "txtEncodedText"));
             Assert.True(DrawsBarcode(form));
         }
     }
@@ -160,7 +161,7 @@ public class Form1Tests
         Assert.Equal("\u00ccAB\u00b7\u00b8\u00b4\u00b8\u00b6\u00b8\u00ce", Code128Fonts.Code128B("AB")); // check 102
         Assert.Equal("\u00cd,B\u00b4\u00b9\u00b4\u00b9\u00b7\u00b8\u00ce", Code128Fonts.Code128C("1234")); // check 82
 
-        Assert.StartsWith("\u00cbA\u00e8\u0001", Code128Fonts.Code128A("A \u0001")); // space and control character
+        Assert.StartsWith("\u00cbA\u00e8i\u00e3", Code128Fonts.Code128A("A \t\u001f")); // space, control values 73 and 95
         Assert.Equal("", Code128Fonts.Code128B("A\u0001"));
         Assert.StartsWith("\u00ccab~", Code128Fonts.Code128B("ab~"));
         Assert.StartsWith("\u00cd\u00e8\u00e3\u00e7", Code128Fonts.Code128C("009599"));

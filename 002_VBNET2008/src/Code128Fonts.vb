@@ -45,6 +45,10 @@ Public Class Code128Fonts
             If input(i) = " "c Then
                 ' print "SPACE" for blanks, when using ascii font
                 code = code & Chr(232)
+            ElseIf Asc(input(i)) < 32 Then
+                ' control codes take the values 64 to 95, printed as in subset C: 64 to 94 as
+                ' value + 32 and 95 as value + 132
+                code = code & If(Asc(input(i)) = 31, Chr(227), Chr(Asc(input(i)) + 96))
             Else
                 code += input(i)
             End If

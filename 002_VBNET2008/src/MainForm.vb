@@ -26,7 +26,7 @@ Public Class MainForm
         End If
 
         ' set the format data here
-        Dim sf As New StringFormat
+        Dim sf As StringFormat = Nothing
         Dim rc As Rectangle = Rectangle.Round(MeasureBarcodeDimensions(g, barcode, sf))
 
         ' Centres the barcode. A 642-wide client and a 300-wide barcode give x = 171; a barcode
@@ -35,6 +35,7 @@ Public Class MainForm
         Dim y As Integer = 160
 
         g.DrawString(barcode, m_font, Brushes.Black, x, y, sf)
+        sf.Dispose()
 
     End Sub
 
@@ -63,6 +64,8 @@ Public Class MainForm
         AddHandler printDoc.PrintPage, AddressOf printDlg_PrintPage
         dlgPrintPreview.Document = printDoc
         dlgPrintPreview.ShowDialog(Me)
+        dlgPrintPreview.Dispose()
+        printDoc.Dispose()
     End Sub
 
 
@@ -102,6 +105,7 @@ Public Class MainForm
     End Sub
 
     Private Sub txtInput_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtInput.TextChanged
+        Me.txtEncodedText.Text = Me.GetBarcode(txtInput.Text)
         Me.Refresh()
     End Sub
 
@@ -170,6 +174,7 @@ Public Class MainForm
         Dim allRect As RectangleF = New RectangleF(0.0F, 0.0F, 5000.0F, 5000.0F)
         Dim charRegions() As Region = g.MeasureCharacterRanges(str, m_font, allRect, refStrFormat)
         Dim regionRect As RectangleF = charRegions(0).GetBounds(g)
+        charRegions(0).Dispose()
         Return regionRect
     End Function
 
@@ -181,7 +186,9 @@ Public Class MainForm
             Try
                 ' An empty, non-numeric or zero point size throws here; the message is shown, and
                 ' the previous font and both text boxes are left as they were.
+                Dim oldFont As Font = m_font
                 m_font = New Font(fname, Convert.ToInt32(cboPointSize.Text))
+                If oldFont IsNot Nothing Then oldFont.Dispose()
                 Me.txtFontUsed.Text = fname
                 Me.txtEncodedText.Text = Me.GetBarcode(txtInput.Text)
 

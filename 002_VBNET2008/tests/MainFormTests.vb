@@ -83,7 +83,7 @@ Public Class MainFormTests
             CType(Find(form, "optCode128A"), RadioButton).Checked = True
             Assert.Equal(Code128Fonts.Code128A("1234"), Find(form, "txtEncodedText").Text)
 
-            ' The boxes follow a switch of subset; the drawing follows typing as well.
+            ' The boxes and the drawing follow typing and a switch of subset.
             For Each rejected As String() In {New String() {"optCode128A", "ab"}, New String() {"optCode128C", "123"},
                                               New String() {"optCode128C", "12a4"}, New String() {"optCode128A", ""}}
                 Find(form, "txtInput").Text = rejected(1)
@@ -94,6 +94,7 @@ Public Class MainFormTests
                 Assert.False(DrawsBarcode(form), rejected(0) & " drew " & rejected(1))
             Next
             Find(form, "txtInput").Text = "1234"
+            Assert.Equal(Code128Fonts.Code128A("1234"), Find(form, "txtEncodedText").Text)
             Assert.True(DrawsBarcode(form))
         End Using
     End Sub
@@ -115,7 +116,7 @@ Public Class MainFormTests
                            Sub(dialog) Assert.Contains(MessageOf(dialog), Function(s) s.StartsWith("Error: ")))
                 Assert.Equal(48.0F, FontSize(form))
                 Assert.Equal("BCW_Code128_6", Find(form, "txtFontUsed").Text)
-                Assert.Equal(SetB1234, Find(form, "txtEncodedText").Text)
+                Assert.Equal(Code128Fonts.Code128B("AB"), Find(form, "txtEncodedText").Text)
             Next
         End Using
     End Sub
@@ -133,7 +134,7 @@ Public Class MainFormTests
         Assert.Equal(ChrW(&HCC) & "AB" & ChrW(&HB7) & ChrW(&HB8) & ChrW(&HB4) & ChrW(&HB8) & ChrW(&HB6) & ChrW(&HB8) & ChrW(&HCE), Code128Fonts.Code128B("AB")) ' check 102
         Assert.Equal(ChrW(&HCD) & ",B" & ChrW(&HB4) & ChrW(&HB9) & ChrW(&HB4) & ChrW(&HB9) & ChrW(&HB7) & ChrW(&HB8) & ChrW(&HCE), Code128Fonts.Code128C("1234")) ' check 82
 
-        Assert.StartsWith(ChrW(&HCB) & "A" & ChrW(&HE8) & ChrW(1), Code128Fonts.Code128A("A " & ChrW(1))) ' space and control character
+        Assert.StartsWith(ChrW(&HCB) & "A" & ChrW(&HE8) & "i" & ChrW(&HE3), Code128Fonts.Code128A("A " & vbTab & ChrW(31))) ' space, control values 73 and 95
         Assert.Equal("", Code128Fonts.Code128B("A" & ChrW(1)))
         Assert.StartsWith(ChrW(&HCC) & "ab~", Code128Fonts.Code128B("ab~"))
         Assert.StartsWith(ChrW(&HCD) & ChrW(&HE8) & ChrW(&HE3) & ChrW(&HE7), Code128Fonts.Code128C("009599"))

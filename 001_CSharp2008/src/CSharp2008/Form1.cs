@@ -44,7 +44,7 @@ namespace CSharp2008
                 return;
             }
 
-            StringFormat myStringFormat = new StringFormat();
+            StringFormat myStringFormat = null;
             // Only the width of this rectangle is used. The ref call also replaces myStringFormat
             // with the typographic format used for measuring, so drawing and measuring use the
             // same format.
@@ -58,6 +58,7 @@ namespace CSharp2008
             int yPosition = 160;
 
             g.DrawString(text, m_font, System.Drawing.Brushes.Black, xPosition, yPosition, myStringFormat);
+            myStringFormat.Dispose();
         }
 
         private void Form1_Resize(object sender, EventArgs e)
@@ -82,6 +83,7 @@ namespace CSharp2008
             RectangleF rectF = new RectangleF(0, 0, 5000, 5000);
             Region[] regArr = g.MeasureCharacterRanges(str, m_font, rectF, refStrFormat);
             RectangleF measureRect = regArr[0].GetBounds(g);
+            regArr[0].Dispose();
             return measureRect;
         }
 
@@ -96,7 +98,9 @@ namespace CSharp2008
                     // A non-numeric, empty or non-positive point size throws here. The message is
                     // shown and m_font keeps the font from the last successful update, while the
                     // name box below still shows the new name.
+                    Font oldFont = m_font;
                     m_font = new Font(fontName, Convert.ToInt32(cboPointSize.Text));
+                    if (oldFont != null) oldFont.Dispose();
                 }
                 catch (Exception ex)
                 {
@@ -202,7 +206,9 @@ namespace CSharp2008
 
         private void txtInput_TextChanged(System.Object sender, System.EventArgs e)
         {
-            // A repaint alone is enough here because Paint encodes the current text itself.
+            // The font does not depend on the text, so only the encoded text box is updated; Paint
+            // encodes the current text itself.
+            txtEncodedText.Text = GetBarcode(txtInput.Text);
             this.Refresh();
         }
         private void btnPrint_Click(System.Object sender, System.EventArgs e)
@@ -216,6 +222,8 @@ namespace CSharp2008
             printPreview.Document = printDoc;
 
             printPreview.ShowDialog(this);
+            printPreview.Dispose();
+            printDoc.Dispose();
         }
 
         private void printDoc_PrintPage(System.Object sender, System.Drawing.Printing.PrintPageEventArgs ev)

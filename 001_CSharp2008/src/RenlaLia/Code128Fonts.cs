@@ -59,11 +59,15 @@ namespace RenlaLia
             tmp += '\x00cb'; // Add START CODE 128A
             for (int i = 0; i < inputLength; i++)
             {
-                // Spaces become '\x00e8'. Every other character, including control characters, is
-                // copied as typed rather than as its looked-up value.
+                // Spaces become '\x00e8'. Control characters take the values 64 to 95, drawn as in
+                // set C: 64 to 94 shift up by 32 and 95 by 132. Every other character is copied.
                 if (input[i] == ' ')
                 {
                     tmp += '\x00e8';
+                }
+                else if (input[i] < ' ')
+                {
+                    tmp += input[i] == '\x001f' ? '\x00e3' : (char)(input[i] + 96);
                 }
                 else
                 {
