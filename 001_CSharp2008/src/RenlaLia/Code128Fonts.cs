@@ -15,7 +15,6 @@ namespace RenlaLia
          */
 		public static string Code128A(string input)
 		{
-            string retValue = "";
             // The sum starts at 103, the value of the set A start character. Each character's
             // value is then multiplied by its 1-based position.
             int Code128Index = 103;
@@ -24,13 +23,13 @@ namespace RenlaLia
             // Begin Error handling
             if (inputLength == 0)
             {
-                return retValue;
+                return "";
             }
             for (int index = 1; index <= inputLength; index++)
             {
                 int Code128LookupValue;
                 // Check ASCII value of char.
-                int charValue = (int)input[index - 1];
+                int charValue = input[index - 1];
 
                 // Characters 32 through 95 take the values 0 to 63, and control characters 0
                 // through 31 take 64 to 95. Anything above 95, such as a lowercase letter, makes
@@ -74,15 +73,13 @@ namespace RenlaLia
                     tmp += input[i];
                 }
             }
-            tmp += C128ToBars((char)Code128Index); // Add checkdigit
+            tmp += C128ToBars(Code128Index); // Add checkdigit
             tmp += '\x00ce';    // Add stop code
             // end barcode conversion
-            retValue = tmp;
-            return retValue;
+            return tmp;
 		}
 		public static string Code128B(string input)
 		{
-			string retValue = "";
 			// Set B starts its sum at 104 and accepts 32 through 126, so lowercase letters pass
 			// but any control character empties the result.
 			int Code128Index = 104; 
@@ -92,14 +89,14 @@ namespace RenlaLia
             // Begin Error handling
             if (inputLength == 0)
             {
-                return retValue;
+                return "";
             }
 
 		    
 		    for (i = 1; i <= inputLength; i++)
 			{
 				// Check ASCII value of char.
-				charValue = (int)input[i-1];
+				charValue = input[i-1];
 				if (charValue >= 32 && charValue <= 126)
 				{
 					Code128LookupValue = charValue - 32;
@@ -131,11 +128,10 @@ namespace RenlaLia
                 tmp += input[i];
             }
             }
-            tmp += C128ToBars((char)Code128Index); // Add checkdigit
+            tmp += C128ToBars(Code128Index); // Add checkdigit
             tmp += '\x00ce';    // Add stop code
                 // end barcode conversion
-                retValue = tmp;
-                return retValue;
+                return tmp;
 		}
 		public static string Code128C(string input)
 		{
@@ -207,7 +203,7 @@ namespace RenlaLia
             // The start character is added in front only after the loop, because the loop builds
             // the data characters on their own.
             retValue = '\x00cd' + retValue;
-            retValue += C128ToBars((char)Code128Index);
+            retValue += C128ToBars(Code128Index);
 
             retValue += '\x00ce';
 			return retValue;
@@ -222,11 +218,11 @@ namespace RenlaLia
 		/// 179 + d and odd positions map it to 183 + d. The same digit therefore gives a different
 		/// character depending on whether its position is even or odd.
 		/// </summary>
-		static string C128ToBars(char chkDigit)
+		static string C128ToBars(int chkDigit)
 		{
             const string BarCode = "2122222221222222211212231213221312221222131223121322122212132213122312121122321221321222311132221231221232212232112211322212312132122231123121313112223211223212213122123221123222112121232123212321211113231311231313211123131321131323112113132311132313111121331123311321311131231133211331213131212113312311312131132133112131313111233113213311213121133123113321113141112214114311111112241114221211241214211411221412211122141124121221141224111421121422112412112211144131112411121341111112421211421212411142121241121242114112124211124212112121412141214121211111431113411311411141131143114111134113111131411141313111414111312114122112142112322331112";
 
-            int charBase = (int)chkDigit * 6;
+            int charBase = chkDigit * 6;
 
             string retStr = "";
             for (int count = 0; count < 6; count++)
