@@ -61,7 +61,7 @@ Public Class MainForm
         Dim dlgPrintPreview As New PrintPreviewDialog
         Dim printDoc As New PrintDocument
 
-        AddHandler printDoc.PrintPage, AddressOf printDlg_PrintPage
+        AddHandler printDoc.PrintPage, AddressOf printDoc_PrintPage
         dlgPrintPreview.Document = printDoc
         dlgPrintPreview.ShowDialog(Me)
         dlgPrintPreview.Dispose()
@@ -69,7 +69,7 @@ Public Class MainForm
     End Sub
 
 
-    Private Sub printDlg_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
+    Private Sub printDoc_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
         ev.Graphics.DrawString(Me.GetBarcode(txtInput.Text), m_font, Brushes.Black, 100, 100)
         ev.HasMorePages = False
     End Sub
@@ -159,11 +159,10 @@ Public Class MainForm
 
     Private Function MeasureBarcodeDimensions(ByRef g As Graphics, ByVal str As String, ByRef refStrFormat As StringFormat) As RectangleF
         'set the System.Drawing.StringFormat object so that it measures each character in the string.
-        Dim cr() As CharacterRange = New CharacterRange(0) {}
+        Dim ranges() As CharacterRange = New CharacterRange(0) {}
         ' One range over the whole string gives a single region whose bounds are the full drawn
         ' width. Paint never passes an empty string.
-        cr(0) = New CharacterRange(0, str.Length)
-        Dim ranges() As CharacterRange = cr
+        ranges(0) = New CharacterRange(0, str.Length)
 
         ' ByRef replaces the caller's format, so Paint draws with the same typographic format that
         ' was measured.
