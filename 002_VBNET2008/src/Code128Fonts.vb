@@ -122,7 +122,7 @@ Public Class Code128Fonts
         Dim v_checksum As Integer ' checksum character's value
         Dim StrLen As Integer ' string length
         Dim code As String ' code for entire string
-        Dim l_c As Integer
+        Dim l_pairValue As Integer
 
 
         StrLen = input.Length
@@ -158,18 +158,18 @@ Public Class Code128Fonts
         For v_pos = 0 To StrLen - 1 Step 2
             ' Each pair is one symbol value from 0 to 99, weighted by its pair index starting at
             ' 1. For "1234" the checksum is 105 + 12*1 + 34*2 = 185, and Mod 103 gives 82.
-            l_c = Convert.ToInt32(input.Substring(v_pos, 2))
-            v_checksum = v_checksum + (v_curpos * l_c) ' compute checksum
+            l_pairValue = Convert.ToInt32(input.Substring(v_pos, 2))
+            v_checksum = v_checksum + (v_curpos * l_pairValue) ' compute checksum
             v_curpos = v_curpos + 1 ' increment counter
 
             ' Value 0 uses the same glyph as a space does in A and B. Values 95 to 99 map to
             ' Chr(227) to Chr(231).
-            If l_c = 0 Then
+            If l_pairValue = 0 Then
                 code = code & Chr(232)
-            ElseIf l_c >= 1 And l_c <= 94 Then
-                code = code & Chr(l_c + 32) ' pair values less than 94 match to the proper character in the font
-            ElseIf l_c >= 95 And l_c <= 99 Then
-                code = code & Chr(l_c + 132) ' pair values from 95 to 99 must be adjusted by 132 to match proper ascii character
+            ElseIf l_pairValue >= 1 And l_pairValue <= 94 Then
+                code = code & Chr(l_pairValue + 32) ' pair values less than 94 match to the proper character in the font
+            ElseIf l_pairValue >= 95 And l_pairValue <= 99 Then
+                code = code & Chr(l_pairValue + 132) ' pair values from 95 to 99 must be adjusted by 132 to match proper ascii character
             End If
         Next v_pos
 
@@ -186,7 +186,7 @@ Public Class Code128Fonts
         'Bar widths of every Code 128 symbol, six digits per symbol.
         Dim C128Keys As String = "2122222221222222211212231213221312221222131223121322122212132213122312121122321221321222311132221231221232212232112211322212312132122231123121313112223211223212213122123221123222112121232123212321211113231311231313211123131321131323112113132311132313111121331123311321311131231133211331213131212113312311312131132133112131313111233113213311213121133123113321113141112214114311111112241114221211241214211411221412211122141124121221141224111421121422112412112211144131112411121341111112421211421212411142121241121242114112124211124212112121412141214121211111431113411311411141131143114111134113111131411141313111414111312114122112142112322331112"
 
-        Dim tempChksum As Integer
+        Dim barChar As Integer
         Dim pat As String
         Dim i As Integer
         Dim chkInt As Integer
@@ -206,16 +206,16 @@ Public Class Code128Fonts
                 ' value of the character -- Char(val) -- for the
                 ' character with decimal value 'n'.  Black bar
                 ' characters start at 180
-                tempChksum = 180 + (Asc(C128Keys.Substring(chkInt + i)) - 48) - 1
+                barChar = 180 + (Asc(C128Keys.Substring(chkInt + i)) - 48) - 1
             Else
                 ' White bar.  We do this by computing the character
                 ' value of the character -- Char(val) -- for the
                 ' character with decimal value 'n'.  White bar
                 ' characters start at 184
-                tempChksum = 184 + (Asc(C128Keys.Substring(chkInt + i)) - 48) - 1
+                barChar = 184 + (Asc(C128Keys.Substring(chkInt + i)) - 48) - 1
             End If
 
-            pat = pat & Chr(tempChksum)
+            pat = pat & Chr(barChar)
 
         Next
 
